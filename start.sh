@@ -17,8 +17,8 @@ PGPASSWORD=cas PGOPTIONS="-c client_min_messages=warning" psql -q -h 127.0.0.1 -
 dotnet build src/App.vbproj -nologo -v q
 
 mkdir -p run
-pkill -f "fastcgi-mono-server4.exe /applications=/:$root/src" || true
-[ -f run/nginx.pid ] && nginx -p "$root/" -c host/nginx.conf -s stop 2>/dev/null || true
+pkill -f "fastcgi-mono-server4.exe .*/socket=tcp:127.0.0.1:9000" || true
+pkill -f "nginx: master process nginx -p .* -c host/nginx.conf" || true
 sleep 1
 nohup fastcgi-mono-server4 /applications=/:"$root/src" /socket=tcp:127.0.0.1:9000 > run/fastcgi.log 2>&1 &
 nginx -p "$root/" -c host/nginx.conf

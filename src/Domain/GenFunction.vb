@@ -8,12 +8,13 @@ Namespace Cylaza.Mediware.CAS.Domain
         ''' <summary>
         ''' Registers a script that runs in the browser once the page's elements exist, on a full
         ''' load and on an UpdatePanel's async postback alike. Each call gets a key of its own, so
-        ''' no call is skipped as a repeat. With bOnReady True the script waits for the document
-        ''' ready event as well.
+        ''' no call is skipped as a repeat, and a line of its own, so a script without a closing
+        ''' semicolon cannot run into the next. With bOnReady True the script waits for the
+        ''' document ready event as well.
         ''' </summary>
         Public Sub RunScript(ByVal page As Page, ByVal sScript As String, ByVal bOnReady As Boolean)
             If bOnReady Then sScript = "$(function () { " & sScript & " });"
-            ScriptManager.RegisterStartupScript(page, page.GetType(), Guid.NewGuid().ToString(), sScript, True)
+            ScriptManager.RegisterStartupScript(page, page.GetType(), Guid.NewGuid().ToString(), sScript & vbCrLf, True)
         End Sub
 
         ''' <summary>
