@@ -56,16 +56,17 @@ Public Class DoctorsLeaveTests
         Assert.Contains("$('#NormalHead').show();", Client.GetStringAsync(PageUrl & "?Module=OP").Result)
     End Sub
 
+    ''' <summary>Without dates the search runs from 7 days back to 15 ahead; the leaves a day outside are left out.</summary>
     <Fact>
     Public Sub SearchByDoctorListsTheDoctorsLeaves()
-        Dim html As String = Search("D003", "", "", "")
+        Dim html As String = Search("D001", "", "", "")
         For Each header As String In {"Sl#", "Department", "Speciality", "Doctor", "From Date", "To Date", "Consulting Session", "Remarks"}
             Assert.Contains(">" & header & "</th>", html)
         Next
         Dim rows As List(Of String()) = GridRows(html)
         Assert.Equal(2, rows.Count)
-        Assert.Equal({"Paediatrics", "Neonatology", "Dr. Sara Thomas", Day("0"), Day("1"), "Evening", "Training"}, rows(0).Skip(1))
-        Assert.Equal("Annual leave", rows(1)(7))
+        Assert.Equal({"Cardiology", "Interventional Cardiology", "Dr. Anita Rao", Day("-7"), Day("-6"), "Full Day", "Family function"}, rows(0).Skip(1))
+        Assert.Equal({Day("15"), Day("16"), "Workshop"}, {rows(1)(4), rows(1)(5), rows(1)(7)})
         Assert.Contains("$('#SearchListGridDiv').show();", html)
     End Sub
 
@@ -74,8 +75,7 @@ Public Class DoctorsLeaveTests
         Dim first As String = Search("", "CARD", "", "", "3")
         Dim second As String = Post(first, "cmbDepartment", "CARD", "hidHeight", "3",
                                     "__EVENTTARGET", "grdDoctorsLeaveSearch", "__EVENTARGUMENT", "Page$2").Content.ReadAsStringAsync().Result
-        Dim firstDays = GridRows(first).Select(Function(r) r(4)).ToArray()
-        Assert.Equal({Day("-7"), Day("-1"), Day("10")}, firstDays)
+        Assert.Equal({Day("-7"), Day("-1"), Day("10")}, GridRows(first).Select(Function(r) r(4)))
         Assert.Equal({Day("15")}, GridRows(second).Select(Function(r) r(4)))
     End Sub
 
@@ -103,11 +103,9 @@ Public Class DoctorsLeaveTests
     End Sub
 
     ''' <summary>
-    ''' No dates: 7 days back to 15 ahead. From alone: up to today. Both: that range. The
-    ''' department narrows the doctors.
+    ''' From alone: up to today. Both dates: that range. The department narrows the doctors.
     ''' </summary>
     <Theory>
-    <InlineData("D001", "", "", "", "-7,15")>
     <InlineData("D001", "", "-30", "", "-30,-8,-7")>
     <InlineData("D001", "", "-8", "16", "-8,-7,15,16")>
     <InlineData("", "ORTH", "", "", "-2,3")>
