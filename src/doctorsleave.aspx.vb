@@ -108,8 +108,15 @@ Public Class FrontDesk_Doctors_Leave
         Dim LeaveFromDateMinusSeven As Date = DateAdd(DateInterval.Day, -7, CurrentDate)
         Dim LeaveToDatePlus15 As Date = DateAdd(DateInterval.Day, 15, CurrentDate)
         Dim DateValue As Boolean
-        DateValue = _genFunction.ConvertToDate(txtLeaveFrom.Value, LeaveFromDate, "dd/MM/yyyy")
-        DateValue = _genFunction.ConvertToDate(txtLeaveTo.Value, LeaveToDate, "dd/MM/yyyy")
+        ' A date box that is filled but holds no dd/MM/yyyy date stops the search.
+        DateValue = _genFunction.ConvertToDate(txtLeaveFrom.Value, LeaveFromDate, "dd/MM/yyyy") Or txtLeaveFrom.Value.Trim.Length = 0
+        DateValue = DateValue And (_genFunction.ConvertToDate(txtLeaveTo.Value, LeaveToDate, "dd/MM/yyyy") Or txtLeaveTo.Value.Trim.Length = 0)
+        If Not DateValue Then
+            _grenscript.RunScript(Me, "ShowError('Warning','Please enter valid from and to date');", False)
+            _grenscript.RunScript(Me, "  $('#SearchListGridDiv').hide();$('#divdemmy').hide();", False)
+            txtLeaveFrom.Focus()
+            Exit Sub
+        End If
         Try
             If cmbDoctor.Value.Trim.Length > 0 Then
                 ' Single quotes are doubled so the value stays inside its SQL string literal.
@@ -276,6 +283,10 @@ Public Class FrontDesk_Doctors_Leave
             ' Ends the response so that none of the normal page markup is appended after the
             ' spreadsheet content.
             Response.End()
+        Catch ex As Threading.ThreadAbortException
+            ' The abort with which Response.End ends the request is no failure: it is passed on
+            ' unlogged.
+            Throw
         Catch ex As Exception
             _grenscript.AddToLogFile("Method : " & MethodBase.GetCurrentMethod.Name & " , Exception: " + ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl.ToString, ex, "", "")
         End Try

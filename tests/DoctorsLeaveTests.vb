@@ -20,7 +20,7 @@ Public Class DoctorsLeaveTests
         Return Client.PostAsync(PageUrl, New FormUrlEncodedContent(form)).Result
     End Function
 
-    ''' <summary>Searches with the given filters; a date is an offset in days from today, or "".</summary>
+    ''' <summary>Searches with the given filters; a date is an offset in days from today, or the text typed.</summary>
     Private Shared Function Search(ByVal doctor As String, ByVal department As String, ByVal fromDay As String, ByVal toDay As String, Optional ByVal rows As String = "") As String
         Return Post(Client.GetStringAsync(PageUrl).Result, "cmbDoctor", doctor, "cmbDepartment", department,
                     "txtLeaveFrom", Day(fromDay), "txtLeaveTo", Day(toDay), "hidHeight", rows,
@@ -28,7 +28,7 @@ Public Class DoctorsLeaveTests
     End Function
 
     Private Shared Function Day(ByVal offset As String) As String
-        If offset = "" Then Return ""
+        If Not IsNumeric(offset) Then Return offset
         Return Date.Today.AddDays(CInt(offset)).ToString("dd/MM/yyyy", CultureInfo.InvariantCulture)
     End Function
 
@@ -118,6 +118,7 @@ Public Class DoctorsLeaveTests
     <InlineData("", "", "", "Please enter atleast one criteria")>
     <InlineData("D001", "0", "-1", "Please enter valid from and to date")>
     <InlineData("D001", "", "5", "Please select a valid from date ")>
+    <InlineData("D001", "12-05-2026", "", "Please enter valid from and to date")>
     <InlineData("D005", "", "", "No doctor leaves found in last 7 days and upcoming 15 days period")>
     <InlineData("D005", "-5", "5", "No doctor leaves found in given criteria")>
     Public Sub EachWarningStopsTheSearch(ByVal doctor As String, ByVal fromDay As String, ByVal toDay As String, ByVal message As String)

@@ -25,13 +25,9 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         ''' <summary>
-        ''' Appends an entry to Logs\ErrorLog.txt under the site root. The abort with which
-        ''' Response.End ends a request is no error: it is thrown on unlogged, since Mono does not
-        ''' always raise it again at the end of the caller's Catch, and the page would then be
-        ''' rendered after what was already written.
+        ''' Appends an entry to Logs\ErrorLog.txt under the site root.
         ''' </summary>
         Public Sub AddToLogFile(ByVal sMessage As String, ByVal ex As Exception, ByVal sUserName As String, ByVal sModule As String)
-            If TypeOf ex Is Threading.ThreadAbortException Then Throw ex
             Dim sFolder As String = Path.Combine(HttpRuntime.AppDomainAppPath, "Logs")
             Directory.CreateDirectory(sFolder)
             File.AppendAllText(Path.Combine(sFolder, "ErrorLog.txt"), Date.Now.ToString("dd/MM/yyyy HH:mm:ss") & " " & sUserName & " " & sModule & " " & sMessage & Environment.NewLine & ex.ToString() & Environment.NewLine)
