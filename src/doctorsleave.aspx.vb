@@ -27,20 +27,20 @@ Public Class FrontDesk_Doctors_Leave
     Protected WithEvents divdemmy As Global.System.Web.UI.HtmlControls.HtmlGenericControl
     Protected WithEvents frmDoctorSearch As Global.System.Web.UI.HtmlControls.HtmlForm
 
-    Dim _grenscript As New GenFunction
+    Dim _genFunction As New GenFunction
 
     ''' <summary>
     ''' Clears the results and every filter, then sets up the date pickers again on the client.
     ''' </summary>
     Protected Sub btnexit_ServerClick(ByVal sender As Object, ByVal e As EventArgs) Handles btnExit.ServerClick
-        _grenscript.RunScript(Me, "$('#SearchListGridDiv').hide();", True)
+        _genFunction.RunScript(Me, "$('#SearchListGridDiv').hide();", True)
         grdDoctorsLeaveSearch.DataSource = Nothing
         grdDoctorsLeaveSearch.DataBind()
         cmbDoctor.SelectedIndex = 0
         cmbDepartment.SelectedIndex = 0
         txtLeaveFrom.Value = ""
         txtLeaveTo.Value = ""
-        _grenscript.RunScript(Me, "calender() ", False)
+        _genFunction.RunScript(Me, "calender() ", False)
     End Sub
 
     Protected Sub btnDocLeaveSearch_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDocLeaveSearch.Click
@@ -49,19 +49,19 @@ Public Class FrontDesk_Doctors_Leave
         ' The "--Select--" items have an empty value, so an unselected list counts as no criterion
         ' here.
         If cmbDoctor.Value.Trim.Length = 0 And txtLeaveFrom.Value.Trim.Length = 0 And txtLeaveTo.Value.Trim.Length = 0 And cmbDepartment.Value.Trim.Length = 0 Then
-            _grenscript.RunScript(Me, "ShowError('Warning','Please enter atleast one criteria');", False)
-            _grenscript.RunScript(Me, "  $('#SearchListGridDiv').hide();$('#divdemmy').hide();", False)
+            _genFunction.RunScript(Me, "ShowError('Warning','Please enter atleast one criteria');", False)
+            _genFunction.RunScript(Me, "  $('#SearchListGridDiv').hide();$('#divdemmy').hide();", False)
             cmbDoctor.Focus()
             Exit Sub
         End If
         ' Order is checked only when both dates are given. A from date later than the to date
         ' stops the search.
         If txtLeaveFrom.Value.Trim.Length > 0 And txtLeaveTo.Value.Trim.Length > 0 Then
-            _grenscript.ConvertToDate(txtLeaveFrom.Value, FromDateValue, "dd/MM/yyyy")
-            _grenscript.ConvertToDate(txtLeaveTo.Value, ToDateValue, "dd/MM/yyyy")
+            _genFunction.ConvertToDate(txtLeaveFrom.Value, FromDateValue, "dd/MM/yyyy")
+            _genFunction.ConvertToDate(txtLeaveTo.Value, ToDateValue, "dd/MM/yyyy")
             If Date.Compare(FromDateValue, ToDateValue) > 0 Then
-                _grenscript.RunScript(Me, "ShowError('Warning','Please enter valid from and to date');", False)
-                _grenscript.RunScript(Me, "  $('#SearchListGridDiv').hide();$('#divdemmy').hide();", False)
+                _genFunction.RunScript(Me, "ShowError('Warning','Please enter valid from and to date');", False)
+                _genFunction.RunScript(Me, "  $('#SearchListGridDiv').hide();$('#divdemmy').hide();", False)
                 txtLeaveFrom.Focus()
                 Exit Sub
             End If
@@ -70,7 +70,7 @@ Public Class FrontDesk_Doctors_Leave
         ' larger result cannot fall past the end.
         grdDoctorsLeaveSearch.PageIndex = 0
         ' Hides any date picker popup left open when the search was submitted.
-        _grenscript.RunScript(Me, "$('#ui-datepicker-div').hide();", True)
+        _genFunction.RunScript(Me, "$('#ui-datepicker-div').hide();", True)
         DoctorLeaveSearch()
     End Sub
 
@@ -99,7 +99,6 @@ Public Class FrontDesk_Doctors_Leave
         Dim DoctorBll As New DoctorBLL
         Dim CriteriaStr As String = ""
         Dim DoctorLeaveDt As New DataTable
-        Dim _genFunction As New GenFunction
         Dim _patientBLL As New PatientBLL
         Dim NumberOfRows As Integer
         Dim LeaveFromDate As Date
@@ -112,8 +111,8 @@ Public Class FrontDesk_Doctors_Leave
         DateValue = _genFunction.ConvertToDate(txtLeaveFrom.Value, LeaveFromDate, "dd/MM/yyyy") Or txtLeaveFrom.Value.Trim.Length = 0
         DateValue = DateValue And (_genFunction.ConvertToDate(txtLeaveTo.Value, LeaveToDate, "dd/MM/yyyy") Or txtLeaveTo.Value.Trim.Length = 0)
         If Not DateValue Then
-            _grenscript.RunScript(Me, "ShowError('Warning','Please enter valid from and to date');", False)
-            _grenscript.RunScript(Me, "  $('#SearchListGridDiv').hide();$('#divdemmy').hide();", False)
+            _genFunction.RunScript(Me, "ShowError('Warning','Please enter valid from and to date');", False)
+            _genFunction.RunScript(Me, "  $('#SearchListGridDiv').hide();$('#divdemmy').hide();", False)
             txtLeaveFrom.Focus()
             Exit Sub
         End If
@@ -144,8 +143,8 @@ Public Class FrontDesk_Doctors_Leave
             ' built but before any query runs.
             If txtLeaveFrom.Value.Trim.Length = 0 And txtLeaveTo.Value.Trim.Length > 0 Then
                 txtLeaveFrom.Focus()
-                _grenscript.RunScript(Me, "ShowError('Warning','Please select a valid from date ');", False)
-                _grenscript.RunScript(Me, "  $('#SearchListGridDiv').hide();$('#divdemmy').hide();", False)
+                _genFunction.RunScript(Me, "ShowError('Warning','Please select a valid from date ');", False)
+                _genFunction.RunScript(Me, "  $('#SearchListGridDiv').hide();$('#divdemmy').hide();", False)
                 txtLeaveFrom.Focus()
                 Exit Sub
             End If
@@ -166,31 +165,31 @@ Public Class FrontDesk_Doctors_Leave
             If IsNothing(DoctorLeaveDt) Then
                 grdDoctorsLeaveSearch.DataSource = Nothing
                 grdDoctorsLeaveSearch.DataBind()
-                _grenscript.RunScript(Me, "$('#PatientSearch').show();$('#divdemmy').hide();", True)
+                _genFunction.RunScript(Me, "$('#PatientSearch').show();$('#divdemmy').hide();", True)
 
                 ' The wording depends on whether the default 7-days-back, 15-days-ahead window was
                 ' used.
                 If txtLeaveFrom.Value.Trim.Length = 0 And txtLeaveTo.Value.Trim.Length = 0 Then
-                    _grenscript.RunScript(Me, "ShowError('Warning','No doctor leaves found in last 7 days and upcoming 15 days period');", False)
+                    _genFunction.RunScript(Me, "ShowError('Warning','No doctor leaves found in last 7 days and upcoming 15 days period');", False)
                 Else
-                    _grenscript.RunScript(Me, "ShowError('Warning','No doctor leaves found in given criteria');", False)
+                    _genFunction.RunScript(Me, "ShowError('Warning','No doctor leaves found in given criteria');", False)
                 End If
 
-                _grenscript.RunScript(Me, "$('#SearchListGridDiv').hide();", True)
+                _genFunction.RunScript(Me, "$('#SearchListGridDiv').hide();", True)
                 cmbDoctor.Focus()
                 Exit Sub
             End If
             If DoctorLeaveDt.Rows.Count = 0 Then
                 grdDoctorsLeaveSearch.DataSource = Nothing
                 grdDoctorsLeaveSearch.DataBind()
-                _grenscript.RunScript(Me, "$('#PatientSearch').show();$('#divdemmy').hide();", True)
+                _genFunction.RunScript(Me, "$('#PatientSearch').show();$('#divdemmy').hide();", True)
 
                 If txtLeaveFrom.Value.Trim.Length = 0 And txtLeaveTo.Value.Trim.Length = 0 Then
-                    _grenscript.RunScript(Me, "ShowError('Warning','No doctor leaves found in last 7 days and upcoming 15 days period');", False)
+                    _genFunction.RunScript(Me, "ShowError('Warning','No doctor leaves found in last 7 days and upcoming 15 days period');", False)
                 Else
-                    _grenscript.RunScript(Me, "ShowError('Warning','No doctor leaves found in given criteria');", False)
+                    _genFunction.RunScript(Me, "ShowError('Warning','No doctor leaves found in given criteria');", False)
                 End If
-                _grenscript.RunScript(Me, "$('#SearchListGridDiv').hide();", True)
+                _genFunction.RunScript(Me, "$('#SearchListGridDiv').hide();", True)
                 cmbDoctor.Focus()
             Else
                 ' hidHeight holds the row count sent by the client. Val gives 0 for blank or
@@ -200,7 +199,7 @@ Public Class FrontDesk_Doctors_Leave
                 If NumberOfRows > 1 Then
                     grdDoctorsLeaveSearch.PageSize = NumberOfRows
                 End If
-                _grenscript.RunScript(Me, "$('#SearchListGridDiv').show();$('#divdemmy').show();", True)
+                _genFunction.RunScript(Me, "$('#SearchListGridDiv').show();$('#divdemmy').show();", True)
                 grdDoctorsLeaveSearch.DataSource = DoctorLeaveDt
                 grdDoctorsLeaveSearch.DataBind()
             End If
@@ -241,18 +240,18 @@ Public Class FrontDesk_Doctors_Leave
         ' Module=OP shows the normal header and moves the search panel down to sit below it. Any
         ' other value shows the empty header instead.
         If Request("Module") = "OP" Then
-            _grenscript.RunScript(Me, "$('#NormalHead').show();", True)
-            _grenscript.RunScript(Me, "$('#EmptyPageHead').hide();", True)
-            _grenscript.RunScript(Me, "$('#PatientSearch').css('margin-top','36px');", True)
+            _genFunction.RunScript(Me, "$('#NormalHead').show();", True)
+            _genFunction.RunScript(Me, "$('#EmptyPageHead').hide();", True)
+            _genFunction.RunScript(Me, "$('#PatientSearch').css('margin-top','36px');", True)
 
         Else
-            _grenscript.RunScript(Me, "$('#NormalHead').hide();", True)
-            _grenscript.RunScript(Me, "$('#EmptyPageHead').show();", True)
-            _grenscript.RunScript(Me, "$('#PatientSearch').css('margin-top','-6px');", True)
+            _genFunction.RunScript(Me, "$('#NormalHead').hide();", True)
+            _genFunction.RunScript(Me, "$('#EmptyPageHead').show();", True)
+            _genFunction.RunScript(Me, "$('#PatientSearch').css('margin-top','-6px');", True)
         End If
         ' Runs on every request, postbacks included, so the date pickers are set up again after
         ' each round trip.
-        _grenscript.RunScript(Me, "calender();", True)
+        _genFunction.RunScript(Me, "calender();", True)
     End Sub
 
     ''' <summary>
@@ -288,12 +287,12 @@ Public Class FrontDesk_Doctors_Leave
             ' unlogged.
             Throw
         Catch ex As Exception
-            _grenscript.AddToLogFile("Method : " & MethodBase.GetCurrentMethod.Name & " , Exception: " + ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl.ToString, ex, "", "")
+            _genFunction.AddToLogFile("Method : " & MethodBase.GetCurrentMethod.Name & " , Exception: " + ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl.ToString, ex, "", "")
         End Try
     End Sub
 
     Protected Sub btnClear_ServerClick(sender As Object, e As System.EventArgs) Handles btnClear.ServerClick
-        _grenscript.RunScript(Me, "$('#SearchListGridDiv').hide();$('#divdemmy').hide();", True)
+        _genFunction.RunScript(Me, "$('#SearchListGridDiv').hide();$('#divdemmy').hide();", True)
         grdDoctorsLeaveSearch.DataSource = Nothing
         grdDoctorsLeaveSearch.DataBind()
         cmbDoctor.SelectedIndex = 0
@@ -301,7 +300,7 @@ Public Class FrontDesk_Doctors_Leave
         txtLeaveTo.Value = ""
         cmbDepartment.SelectedIndex = 0
         cmbDoctor.Focus()
-        _grenscript.RunScript(Me, " $('#DivPatInfo').fadeOut(1000);", False)
+        _genFunction.RunScript(Me, " $('#DivPatInfo').fadeOut(1000);", False)
 
     End Sub
 
