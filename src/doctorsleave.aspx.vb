@@ -99,7 +99,6 @@ Public Class FrontDesk_Doctors_Leave
         Dim DoctorBll As New DoctorBLL
         Dim CriteriaStr As String = ""
         Dim DoctorLeaveDt As New DataTable
-        Dim _patientBLL As New PatientBLL
         Dim NumberOfRows As Integer
         Dim LeaveFromDate As Date
         Dim LeaveToDate As Date
@@ -157,8 +156,6 @@ Public Class FrontDesk_Doctors_Leave
                 CriteriaStr = CriteriaStr.Substring(0, CriteriaStr.Length - 3)
             End If
 
-
-            Dim column As DataColumn = New DataColumn
 
             DoctorLeaveDt = DoctorBll.GetDoctorsLeave(CriteriaStr)
 
