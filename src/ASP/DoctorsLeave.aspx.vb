@@ -234,9 +234,8 @@ Namespace ASP
 
         <DebuggerNonUserCode()>
         Private Sub __BuildControl__control9(ByVal __ctrl As Control)
-            Dim literal As DataBoundLiteralControl = Me.__BuildControl__control10()
             Dim __parser As IParserAccessor = __ctrl
-            __parser.AddParsedSubObject(literal)
+            __parser.AddParsedSubObject(Me.__BuildControl__control10())
         End Sub
 
         <DebuggerNonUserCode()>
@@ -329,7 +328,6 @@ Namespace ASP
         ''' </summary>
         Public Sub __DataBinding__control19(ByVal sender As Object, ByVal e As System.EventArgs)
             Dim target As Label = DirectCast(sender, Label)
-            Dim container As IDataItemContainer = DirectCast(target.BindingContainer, IDataItemContainer)
             ' The tooltip repeats the full remark text, which stays readable when the cell's CSS
             ' class limits what is shown.
             target.ToolTip = System.Convert.ToString(Me.Eval("remarks"), System.Globalization.CultureInfo.CurrentCulture)
